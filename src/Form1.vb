@@ -114,6 +114,9 @@ Public Class Form1
 	End Sub
 
 	Private Sub Form1_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+		' Mono löst Shown auch für ein in Form1_Load geschlossenes Fenster aus (EULA abgelehnt)
+		If Me.IsDisposed Then Exit Sub
+
 		If Syslog_Service_IsInstalled = True And Syslog_IsRunningAsService = False Then
 			Exit Sub
 		End If
