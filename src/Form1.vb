@@ -144,6 +144,11 @@ Public Class Form1
 		End Try
 	End Sub
 
+	Private Sub Form1_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+		' Unter Mono endet die Nachrichtenschleife sonst nicht, wenn das Fenster während Application.DoEvents geschlossen wird
+		Application.ExitThread()
+	End Sub
+
 	Private Sub ListenForSyslogs()
 		' UDP-Listener starten
 		LogFile_Write_Dienst(" -> Warten auf Daten")

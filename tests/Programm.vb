@@ -104,9 +104,29 @@ Public NotInheritable Class Programm
         Return Ui(Hauptfenster, Aktion)
     End Function
 
+    Public Shared Sub Ausfuehren(Formular As Form, Aktion As Action)
+        Formular.Invoke(Aktion)
+    End Sub
+
+    Public Sub Ausfuehren(Aktion As Action)
+        Ausfuehren(Hauptfenster, Aktion)
+    End Sub
+
     ''' <summary>Clicks without waiting, for a click that opens a modal dialog.</summary>
     Public Shared Sub Klick(Formular As Form, Knopf As Func(Of Object))
         Formular.BeginInvoke(Sub() Knopf().PerformClick())
+    End Sub
+
+    ' Opens Konfiguration through its button.
+    Public Function Konfiguration() As Konfiguration
+        Klick(Hauptfenster, Function() Hauptfenster.TSB_Konfiguration)
+        Warte(Function() Offen(Of Konfiguration)() IsNot Nothing AndAlso Offen(Of Konfiguration)().Modal, "Konfiguration")
+        Return Offen(Of Konfiguration)()
+    End Function
+
+    Public Shared Sub Schliessen(Dialog As Form)
+        Dialog.BeginInvoke(Sub() Dialog.Close())
+        Warte(Function() Dialog.IsDisposed OrElse Not Dialog.Visible, "schließen")
     End Sub
 
     Public Shared Sub Warte(Bedingung As Func(Of Boolean), Was As String, Optional Sekunden As Integer = 10)
@@ -153,9 +173,14 @@ Public NotInheritable Class Programm
         Return Date.Now.Year.ToString & Date.Now.Month.ToString & Date.Now.Day.ToString & "_" & Name
     End Function
 
+    ' Closes the open windows, dialogs first, until the program has ended.
     Public Sub Dispose() Implements IDisposable.Dispose
-        Dim Fenster = Hauptfenster
-        If Thread.IsAlive AndAlso Fenster IsNot Nothing Then Fenster.BeginInvoke(Sub() Fenster.Close())
-        If Not Thread.Join(10000) Then Throw New TimeoutException("Programmende " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name & ":" & f.GetHashCode() & ":" & f.IsDisposed & ":" & f.Visible & ":" & f.Modal)))
+        Dim Ende = Date.Now.AddSeconds(10)
+        Do While Thread.IsAlive AndAlso Date.Now < Ende
+            Dim Fenster = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso Not f.IsDisposed)
+            If Fenster IsNot Nothing Then Fenster.BeginInvoke(Sub() Fenster.Close())
+            Thread.Join(500)
+        Loop
+        If Thread.IsAlive Then Throw New TimeoutException("Programmende " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name & ":" & f.GetHashCode() & ":" & f.IsDisposed & ":" & f.Visible & ":" & f.Modal)))
     End Sub
 End Class
