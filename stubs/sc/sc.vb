@@ -46,7 +46,8 @@ Module sc
                 Using Key As RegistryKey = Registry.LocalMachine.OpenSubKey(KeyName)
                     Image = CStr(Key.GetValue("ImagePath")).Trim(""""c).Replace("\"c, Path.DirectorySeparatorChar)
                 End Using
-                Dim Started As Process = Process.Start(New ProcessStartInfo(Image) With {.UseShellExecute = False})
+                ' A service has no console: it gets pipes of its own, so that whoever reads sc's output does not wait for the service.
+                Dim Started As Process = Process.Start(New ProcessStartInfo(Image) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
                 Using Key As RegistryKey = Registry.LocalMachine.OpenSubKey(KeyName, True)
                     Key.SetValue("ProcessId", Started.Id)
                 End Using
