@@ -65,6 +65,7 @@ Public NotInheritable Class Programm
         Environment.SetEnvironmentVariable("WINDIR", Ordner)
         Thread = New Thread(Sub() GetType(Form1).Assembly.EntryPoint.Invoke(Nothing, New Object() {New String() {}}))
         Thread.SetApartmentState(ApartmentState.STA)
+        Thread.IsBackground = True
         Thread.Start()
         If Zustimmen Then
             EulaZustimmen()
@@ -176,11 +177,18 @@ Public NotInheritable Class Programm
     ' Closes the open windows, dialogs first, until the program has ended.
     Public Sub Dispose() Implements IDisposable.Dispose
         Dim Ende = Date.Now.AddSeconds(10)
-        Do While Thread.IsAlive AndAlso Date.Now < Ende
+        Do Until Beendet() OrElse Date.Now > Ende
             Dim Fenster = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso Not f.IsDisposed)
             If Fenster IsNot Nothing Then Fenster.BeginInvoke(Sub() Fenster.Close())
             Thread.Join(500)
         Loop
-        If Thread.IsAlive Then Throw New TimeoutException("Programmende " & String.Join(",", Application.OpenForms.Cast(Of Form).Select(Function(f) f.GetType().Name & ":" & f.GetHashCode() & ":" & f.IsDisposed & ":" & f.Visible & ":" & f.Modal)))
+        If Not Beendet() Then Throw New TimeoutException("Programmende")
+        Thread.Join(2000)
     End Sub
+
+    ' Mono's message loop can miss its end when the main window is closed inside Application.DoEvents:
+    ' the program has ended once all its windows are gone (Form1_Closing has stopped the listener by then).
+    Public Function Beendet() As Boolean
+        Return Not Thread.IsAlive OrElse Application.OpenForms.Cast(Of Form)().All(Function(f) f.IsDisposed)
+    End Function
 End Class
