@@ -35,11 +35,15 @@ Namespace Global.System.ServiceProcess
             Using Key As RegistryKey = Registry.LocalMachine.OpenSubKey(ServiceKey(name))
                 If Key Is Nothing OrElse Key.GetValue("ProcessId") Is Nothing Then Return Nothing
                 Dim Id As Integer = CInt(Key.GetValue("ProcessId"))
-                ' A process that ended but was not yet reaped still has its /proc entry, in state Z.
-                Dim StatFile As String = "/proc/" & Id & "/stat"
-                If Not File.Exists(StatFile) OrElse File.ReadAllText(StatFile).Split(")"c)(1).Trim().StartsWith("Z") Then Return Nothing
+                If Not ProcessLives(Id) Then Return Nothing
                 Return Process.GetProcessById(Id)
             End Using
+        End Function
+
+        ' A process that ended but was not yet reaped still has its /proc entry, in state Z.
+        Public Shared Function ProcessLives(ByVal Id As Integer) As Boolean
+            Dim StatFile As String = "/proc/" & Id & "/stat"
+            Return File.Exists(StatFile) AndAlso Not File.ReadAllText(StatFile).Split(")"c)(1).Trim().StartsWith("Z")
         End Function
     End Class
 End Namespace

@@ -82,5 +82,9 @@ Module sc
             Process.GetProcessById(Id).Kill()
         Catch ex As Exception
         End Try
+        ' As a service that has stopped: sc returns once the process has ended and let go of its port.
+        Do While ServiceController.ProcessLives(Id)
+            Threading.Thread.Sleep(50)
+        Loop
     End Sub
 End Module
