@@ -66,6 +66,8 @@ Public Class LogTests
             Using p As New Programm
                 Programm.Senden("<13>port deny 22", "<13>paket drop", "<13>paket Drop", "<13>port DENY 23")
                 Warte_auf_Zeilen(Programm.Heute("alldata.log"), 4)
+                ' The last message matches: its filter line follows its line in the all-data log.
+                Warte_auf_Zeilen(Programm.Heute("127.0.0.1_Firewall.log"), 2)
                 Assert.Equal({"paket Drop", "port DENY 23"}, Felder(Programm.Heute("127.0.0.1_Firewall.log")).Select(Function(f) f(6)))
             End Using
         End Using
