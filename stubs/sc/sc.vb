@@ -46,8 +46,9 @@ Module sc
                 Using Key As RegistryKey = Registry.LocalMachine.OpenSubKey(KeyName)
                     Image = CStr(Key.GetValue("ImagePath")).Trim(""""c).Replace("\"c, Path.DirectorySeparatorChar)
                 End Using
-                ' A service has no console: it gets pipes of its own, so that whoever reads sc's output does not wait for the service.
-                Dim Started As Process = Process.Start(New ProcessStartInfo(Image) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+                ' A service has no console: its output goes to /dev/null (exec keeps the process id), so that whoever
+                ' reads sc's output does not wait for the service, and the service never writes to a closed pipe.
+                Dim Started As Process = Process.Start(New ProcessStartInfo("/bin/sh", "-c ""exec mono \""$0\"" >/dev/null 2>&1"" """ & Image & """") With {.UseShellExecute = False})
                 Using Key As RegistryKey = Registry.LocalMachine.OpenSubKey(KeyName, True)
                     Key.SetValue("ProcessId", Started.Id)
                 End Using
