@@ -153,6 +153,7 @@ Public NotInheritable Class Programm
     End Function
 
     Public Shared Sub Senden(ParamArray Meldungen As String())
+        Warte(AddressOf Lauscht, "Port 514")
         Using Client As New UdpClient()
             For Each Inhalt In Meldungen
                 Dim Bytes = System.Text.Encoding.ASCII.GetBytes(Inhalt)
@@ -160,6 +161,11 @@ Public NotInheritable Class Programm
             Next
         End Using
     End Sub
+
+    ' Port 514 is bound: Linux lists the UDP sockets in /proc/net/udp, the port in hex after the address.
+    Public Shared Function Lauscht() As Boolean
+        Return {"/proc/net/udp", "/proc/net/udp6"}.Where(AddressOf File.Exists).SelectMany(AddressOf File.ReadAllLines).Any(Function(Zeile) Zeile.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)(1).EndsWith(":0202"))
+    End Function
 
     ''' <summary>The lines of a file in the program folder, or none.</summary>
     Public Shared Function Zeilen(Name As String) As String()
