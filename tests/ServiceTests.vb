@@ -15,13 +15,10 @@ Public Class ServiceTests
         Return Programm.Ui(k, Function() k.TextBox_Dienst_Log.Text)
     End Function
 
-    ' Sends until the message is written: the service binds port 514 a moment after it logs that it waits.
+    ' Sends once the service has bound port 514 and waits until the message is written.
     Private Shared Sub Gesendet_und_geschrieben(Meldung As String, Datei As String)
-        Programm.Warte(Function()
-                           Programm.Senden(Meldung)
-                           Threading.Thread.Sleep(700)
-                           Return Programm.Zeilen(Datei).Any(Function(Zeile) Zeile.EndsWith(Meldung.Substring(4)))
-                       End Function, Datei, 30)
+        Programm.Senden(Meldung)
+        Programm.Warte(Function() Programm.Zeilen(Datei).Any(Function(Zeile) Zeile.EndsWith(Meldung.Substring(4))), Datei, 30)
     End Sub
 
     <Fact>
