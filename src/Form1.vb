@@ -324,14 +324,14 @@ Public Class Form1
 				Syslog_Spezial_Filter = Registry_Read_Value("Software\Garnono Soldevel\Syslog\" & aryText(0), "Filter")
 
 				If Syslog_Spezial_CaseSensitive.ToLower = "false" Then
-					For Each sMessage As String In Syslog_Spezial_Filter.Split(vbNewLine)
+					For Each sMessage As String In Syslog_Spezial_Filter.Split(vbLf)
 						If sMessage.Trim() <> "" AndAlso Syslog_Messages.Item(0).ToString.ToLower.Contains(sMessage.Trim().ToLower) = True Then
 							Syslog_Spezial_Write = True
 							Exit For
 						End If
 					Next
 				Else
-					For Each sMessage As String In Syslog_Spezial_Filter.Split(vbNewLine)
+					For Each sMessage As String In Syslog_Spezial_Filter.Split(vbLf)
 						If sMessage.Trim() <> "" AndAlso Syslog_Messages.Item(0).ToString.Contains(sMessage.Trim()) = True Then
 							Syslog_Spezial_Write = True
 							Exit For

@@ -46,7 +46,7 @@ Public Class LogTests
                                        k.ToolStripButton_New.PerformClick()
                                        k.TextBox_IP.Text = "127.0.0.1"
                                        k.TextBox_Logname.Text = "Firewall"
-                                       k.TextBox_Filter.Text = "DENY" & vbNewLine & "Drop"
+                                       k.TextBox_Filter.Text = "DENY" & vbLf & "Drop"
                                        k.ToolStripButton_Speichern.PerformClick()
                                    End Sub)
             Programm.Schliessen(k)
