@@ -478,7 +478,7 @@ Public Class Form1
 			If ComboBox_IP.SelectedItem = "Alle" Or ComboBox_IP.SelectedItem = sIP Then
 				Try
 					neueneue = dtable_Anwendungen.NewRow()
-					neueneue("IP") = aryText(0)
+					neueneue("IP") = sIP
 					neueneue("Date") = aryText(1)
 					neueneue("Facility") = aryText(3)
 					neueneue("Priority") = aryText(4)

@@ -60,7 +60,7 @@ Public Class ViewTests
             Programm.Klick(p.Hauptfenster, Function() p.Hauptfenster.TSB_Fileview)
             Programm.Warte(Function() Nachrichten(p).Length = 3, "Datei View")
             Assert.Equal({"erste EVENT Meldung", "zweite Meldung", "dritte Meldung"}, Nachrichten(p))
-            Assert.Equal({"127.0.0.1", "10.0.0.9", "127.0.0.1"}, p.Ui(Function() p.Hauptfenster.DataGridView_Syslog.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("IP").Value).Trim()).ToArray()))
+            Assert.Equal({"127.0.0.1", "10.0.0.9", "127.0.0.1"}, p.Ui(Function() p.Hauptfenster.DataGridView_Syslog.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells("IP").Value)).ToArray()))
         End Using
     End Sub
 
