@@ -94,7 +94,7 @@ Public Class ViewTests
 
             ' Double-click shows the whole message.
             Dim Zelle As New DataGridViewCellEventArgs(4, 1)
-            f.BeginInvoke(Sub() GetType(DataGridView).GetMethod("OnCellContentDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.DataGridView_Syslog, {Zelle}))
+            f.BeginInvoke(Sub() GetType(DataGridView).GetMethod("OnCellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.DataGridView_Syslog, {Zelle}))
             Assert.Equal("zweite Meldung", Programm.Meldung())
 
             p.Ausfuehren(Sub() f.Button_Syslog_Clear.PerformClick())
