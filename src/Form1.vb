@@ -534,6 +534,7 @@ Public Class Form1
 				Next
 			End If
 
+			If DataGridView_Syslog.Rows(e.RowIndex).DefaultCellStyle.BackColor <> SelectedColor Then DataGridView_Syslog.InvalidateRow(e.RowIndex)
 			DataGridView_Syslog.Rows(e.RowIndex).DefaultCellStyle.BackColor = SelectedColor
 		Catch ex As Exception
 		End Try
