@@ -11,7 +11,7 @@ Public Class Form1
 	Dim Syslog_Thread As Thread
 
 	' Definieren einer ArrayList zum Einpflegen eingehender Text-Messages
-	Dim Syslog_Messages As New ArrayList(1)
+	Dim Syslog_Messages As ArrayList = ArrayList.Synchronized(New ArrayList(1))
 	Dim Syslog_Messages_File As New ArrayList(1)
 
 	' Definieren eines IPEndpoints, um UDP-Messages emfangen zu können
