@@ -167,8 +167,11 @@ Public Class Form1
 				strReceivedSyslogs = System.Text.Encoding.ASCII.GetString(arrReceivedBytes)
 				strFromIp = ipeRemoteIpEndPoint.Address.ToString
 
-				' Empfangene Syslogs in der Listbox ausgeben
-				FillLog(strReceivedSyslogs, strFromIp)
+				' Empfangene Syslogs in der Listbox ausgeben; ein Datagramm ohne lesbare Priorität wird verworfen
+				Try
+					FillLog(strReceivedSyslogs, strFromIp)
+				Catch ex As Exception
+				End Try
 
 				strReceivedSyslogs = ""
 			Loop

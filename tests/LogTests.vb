@@ -14,7 +14,8 @@ Public Class LogTests
     <Fact>
     Public Sub Meldungen_landen_in_Alle_Daten_und_Geraetelog()
         Using z As New Zustand, p As New Programm
-            Programm.Senden("<13>hallo user", "<187>lokal fehler", "<200>kaputt")
+            ' A datagram without a priority is dropped, and those after it are still received.
+            Programm.Senden("ohne Prioritaet", "<13>hallo user", "<187>lokal fehler", "<200>kaputt")
             Warte_auf_Zeilen(Programm.Heute("127.0.0.1_data.log"), 3)
             Warte_auf_Zeilen(Programm.Heute("alldata.log"), 3)
             Dim Zeilen = Felder(Programm.Heute("alldata.log"))
