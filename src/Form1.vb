@@ -152,13 +152,13 @@ Public Class Form1
 	Private Sub ListenForSyslogs()
 		' UDP-Listener starten
 		LogFile_Write_Dienst(" -> Warten auf Daten")
-		udpcUDPClient = New UdpClient(514)
 
 		Dim arrReceivedBytes As Byte()
 		Dim strReceivedSyslogs As String
 		Dim strFromIp As String
 
 		Try
+			udpcUDPClient = New UdpClient(514)
 			Do
 				' Empfangen eines Syslogs und Speichern des Inhalts inklusive Port sowie IP des Senders
 				arrReceivedBytes = udpcUDPClient.Receive(ipeRemoteIpEndPoint)

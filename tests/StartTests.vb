@@ -50,6 +50,19 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub Belegter_Port_514_beendet_das_Programm_nicht()
+        ' Another program holds port 514 (Mono's UdpClient shares a port unless it is held exclusively).
+        Using z As New Zustand, Belegt As New Net.Sockets.UdpClient() With {.ExclusiveAddressUse = True}
+            Belegt.Client.Bind(New Net.IPEndPoint(Net.IPAddress.Any, 514))
+            Using p As New Programm
+                Dim Lauscher = CType(GetType(Form1).GetField("Syslog_Thread", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(p.Hauptfenster), Threading.Thread)
+                Programm.Warte(Function() Not Lauscher.IsAlive, "Lauscher endet")
+                Assert.True(p.Ui(Function() p.Hauptfenster.Visible))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Hilfe_oeffnet_den_Hilfedialog()
         Using z As New Zustand, p As New Programm
             Programm.Klick(p.Hauptfenster, Function() p.Hauptfenster.ToolStripButton_Help)
