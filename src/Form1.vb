@@ -371,6 +371,7 @@ Public Class Form1
 		If Registry_Read_Value("SYSTEM\CurrentControlSet\Services\IxraLorSyslog", "DisplayName") = "IxraLorSyslog" Then
 			Dim sc As New ServiceProcess.ServiceController("IxraLorSyslog")
 			ToolStripStatusLabel_Dienststatus.Text = "Dienst Installiert - " & sc.Status.ToString & " " & Syslog_Connect_Status & " " & sDateipfad
+			sc.Dispose()
 		Else
 			ToolStripStatusLabel_Dienststatus.Text = "Dienst NICHT installiert " & Syslog_Connect_Status & " " & sDateipfad
 		End If

@@ -48,6 +48,7 @@ Public Class Konfiguration
                 Konfiguration.Button_Dienst_Stop.Enabled = False
                 Konfiguration.Button_Dienst_Start.Enabled = True
             End If
+            ServicesController.Dispose()
 
             ' The Update button is enabled whenever Syslog_Service_Version differs from the file
             ' version of the service executable next to this program. Any difference counts, newer
@@ -163,6 +164,7 @@ Public Class Konfiguration
         Catch ex As Exception
             returnvalue = "Error=" & ex.Message & vbNewLine
         End Try
+        lProcess.Dispose()
 
         Return returnvalue
     End Function

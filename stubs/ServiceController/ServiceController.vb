@@ -13,6 +13,8 @@ Namespace Global.System.ServiceProcess
     End Enum
 
     Public Class ServiceController
+        Inherits ComponentModel.Component
+
         Private ReadOnly ServiceName As String
 
         Public Sub New(ByVal name As String)
