@@ -111,6 +111,10 @@ Public Class Konfiguration
         ' file open, and the write would fail.
         TextBox_Dienst_Log.AppendText(Dienst_Command("stop IxraLorSyslog"))
         Try
+            ' sc.exe returns while the service is still stopping, so the write waits until it has stopped.
+            Using ServicesController = New ServiceController("IxraLorSyslog")
+                ServicesController.WaitForStatus(ServiceControllerStatus.Stopped, TimeSpan.FromSeconds(30))
+            End Using
             File.WriteAllBytes(Application.StartupPath & "\MSoldevel Syslog Service.exe", My.Resources.IxraLor_Syslog_Service)
             TextBox_Dienst_Log.AppendText("Update durchgeführt")
         Catch ex As Exception

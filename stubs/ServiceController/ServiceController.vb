@@ -28,6 +28,14 @@ Namespace Global.System.ServiceProcess
             End Get
         End Property
 
+        Public Sub WaitForStatus(ByVal desiredStatus As ServiceControllerStatus, ByVal timeout As TimeSpan)
+            Dim Ende As Date = Date.Now + timeout
+            Do Until Status = desiredStatus
+                If Date.Now > Ende Then Throw New TimeoutException("The service did not reach the status " & desiredStatus.ToString() & ".")
+                Threading.Thread.Sleep(250)
+            Loop
+        End Sub
+
         Public Shared Function ServiceKey(ByVal name As String) As String
             Return "SYSTEM\CurrentControlSet\Services\" & name
         End Function
