@@ -89,7 +89,7 @@ Public Class Form1
 		If Registry_Read_Value("Software\Garnono Soldevel\Syslog", "AlleDatenLogproTag") = "False" Then
 			Syslog_AllData_File = "alldata.log"
 		Else
-			Syslog_AllData_File = Date.Now.Year.ToString & Date.Now.Month.ToString & Date.Now.Day.ToString & "_alldata.log"
+			Syslog_AllData_File = Date.Now.ToString("yyyyMMdd") & "_alldata.log"
 		End If
 
 		' EULA anzeigen
@@ -621,7 +621,7 @@ Public Class Form1
 		If Registry_Read_Value("Software\Garnono Soldevel\Syslog", "AlleDatenLogproTag") = "False" Then
 			Dateiname = "alldata.log"
 		Else
-			Dateiname = Date.Now.Year.ToString & Date.Now.Month.ToString & Date.Now.Day.ToString & "_alldata.log"
+			Dateiname = Date.Now.ToString("yyyyMMdd") & "_alldata.log"
 		End If
 
 		' Wenn ein neuer Dataname anhand des Datums entsteht
@@ -732,7 +732,7 @@ Public Class Form1
 		If Registry_Read_Value("Software\Garnono Soldevel\Syslog", "AlleDatenDeviceLogproTag") = "False" Then
 			Dateiname = Logdatei_Hostname & "_data.log"
 		Else
-			Dateiname = Date.Now.Year.ToString & Date.Now.Month.ToString & Date.Now.Day.ToString & "_" & Logdatei_Hostname & "_data.log"
+			Dateiname = Date.Now.ToString("yyyyMMdd") & "_" & Logdatei_Hostname & "_data.log"
 		End If
 
 		' Wenn ein neuer Dataname anhand des Datums entsteht
@@ -843,7 +843,7 @@ Public Class Form1
 		If Registry_Read_Value("Software\Garnono Soldevel\Syslog\" & Logdatei_Hostname, "LogproTag") = "False" Then
 			Dateiname = Logdatei_Hostname & "_" & Logdatei_Name & ".log"
 		Else
-			Dateiname = Date.Now.Year.ToString & Date.Now.Month.ToString & Date.Now.Day.ToString & "_" & Logdatei_Hostname & "_" & Logdatei_Name & ".log"
+			Dateiname = Date.Now.ToString("yyyyMMdd") & "_" & Logdatei_Hostname & "_" & Logdatei_Name & ".log"
 		End If
 
 		' Wenn ein neuer Dataname anhand des Datums entsteht
@@ -1031,7 +1031,7 @@ Public Class Form1
 		If Registry_Read_Value("Software\Garnono Soldevel\Syslog", "AlleDatenLogproTag") = "False" Then
 			Syslog_AllData_File = "alldata.log"
 		Else
-			Syslog_AllData_File = Date.Now.Year.ToString & Date.Now.Month.ToString & Date.Now.Day.ToString & "_alldata.log"
+			Syslog_AllData_File = Date.Now.ToString("yyyyMMdd") & "_alldata.log"
 		End If
 
 		' Datei immer lesen, kann sich aber auch geändert werden innerhalb einer Sekunde

@@ -177,7 +177,7 @@ Public NotInheritable Class Programm
     End Function
 
     Public Shared Function Heute(Name As String) As String
-        Return Date.Now.Year.ToString & Date.Now.Month.ToString & Date.Now.Day.ToString & "_" & Name
+        Return Date.Now.ToString("yyyyMMdd") & "_" & Name
     End Function
 
     ' Closes the open windows, dialogs first, until the program has ended.
