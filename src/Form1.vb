@@ -399,7 +399,7 @@ Public Class Form1
 		End If
 
 		' DienstDatei kopieren und somit die Nutzungssprerrung aufheben
-		Dim Dateipfad As String = Environment.GetEnvironmentVariable("TEMP") & "_Dienstd.bak"
+		Dim Dateipfad As String = Environment.GetEnvironmentVariable("TEMP") & "\_Dienstd.bak"
 		Try
 			File.Copy(sDateipfad, Dateipfad, True)
 		Catch ex As Exception
