@@ -6,12 +6,12 @@ Public Class Konfiguration
     ''' <summary>
     ''' The service status and the filter-log list are read first, then the log limits.
     ''' </summary>
-    Private Sub Form3_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Konfiguration_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Read_Konfiguration_Dienst()
         Read_Konfiguration_Logdateien()
     End Sub
 
-    Private Sub Form3_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
+    Private Sub Konfiguration_Closed(sender As Object, e As EventArgs) Handles MyBase.Closed
         MyBase.Dispose()
     End Sub
 
