@@ -982,7 +982,7 @@ Public Class Form1
 		Timer_Filelog.Enabled = False
 	End Sub
 
-	Private Sub DataGridView_Syslog_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView_Syslog.CellDoubleClick
+	Private Sub DataGridView_Syslog_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView_Syslog.CellDoubleClick
 		Dim CurrentRow As DataGridViewRow = DataGridView_Syslog.Rows(e.RowIndex)
 		MsgBox(CurrentRow.Cells("Message").Value.ToString, MsgBoxStyle.OkOnly, CurrentRow.Cells("IP").Value.ToString & " - " & CurrentRow.Cells("Date").Value.ToString)
 	End Sub
