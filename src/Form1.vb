@@ -460,7 +460,7 @@ Public Class Form1
 
 		' Liste abarbeiten
 		For Each sZeile As String In Syslog_Messages_File
-			Dim neueneue As DataRow
+			Dim neueZeile As DataRow
 			' Teile nach FileSplitter auf
 			aryText = Split(sZeile, Syslog_FileSplitter)
 
@@ -481,13 +481,13 @@ Public Class Form1
 			' Prüfen, ob IP Filter greift. Kein IP-Filter wird auch angezeigt
 			If ComboBox_IP.SelectedItem = "Alle" Or ComboBox_IP.SelectedItem = sIP Then
 				Try
-					neueneue = dtable_Anwendungen.NewRow()
-					neueneue("IP") = sIP
-					neueneue("Date") = aryText(1)
-					neueneue("Facility") = aryText(3)
-					neueneue("Priority") = aryText(4)
-					neueneue("Message") = aryText(6)
-					dtable_Anwendungen.Rows.Add(neueneue)
+					neueZeile = dtable_Anwendungen.NewRow()
+					neueZeile("IP") = sIP
+					neueZeile("Date") = aryText(1)
+					neueZeile("Facility") = aryText(3)
+					neueZeile("Priority") = aryText(4)
+					neueZeile("Message") = aryText(6)
+					dtable_Anwendungen.Rows.Add(neueZeile)
 				Catch ex As Exception
 				End Try
 			End If
@@ -546,14 +546,14 @@ Public Class Form1
 
 	Private Sub File_Show_Archiv()
 		Dim aryText() As String
-		Dim neueneue As New DataTable
+		Dim neueTabelle As New DataTable
 
 		Try
-			neueneue.Columns.Add(New DataColumn("Tabelle_Label_IP", GetType(String)))
-			neueneue.Columns.Add(New DataColumn("Tabelle_Label_Datum", GetType(String)))
-			neueneue.Columns.Add(New DataColumn("Tabelle_Label_Faci", GetType(String)))
-			neueneue.Columns.Add(New DataColumn("Tabelle_Label_Prio", GetType(String)))
-			neueneue.Columns.Add(New DataColumn("Tabelle_Label_Message", GetType(String)))
+			neueTabelle.Columns.Add(New DataColumn("Tabelle_Label_IP", GetType(String)))
+			neueTabelle.Columns.Add(New DataColumn("Tabelle_Label_Datum", GetType(String)))
+			neueTabelle.Columns.Add(New DataColumn("Tabelle_Label_Faci", GetType(String)))
+			neueTabelle.Columns.Add(New DataColumn("Tabelle_Label_Prio", GetType(String)))
+			neueTabelle.Columns.Add(New DataColumn("Tabelle_Label_Message", GetType(String)))
 		Catch ex As Exception
 		End Try
 
@@ -579,7 +579,7 @@ Public Class Form1
 			' Prüfen, ob IP Filter greift. Kein IP-Filter wird auch angezeigt
 			If ComboBox_IP.SelectedItem = "Alle" Or ComboBox_IP.SelectedItem = sIP Then
 				Try
-					neueneue.NewRow()
+					neueTabelle.NewRow()
 					DataGridView_Syslog.Rows.Add(aryText(0), aryText(1), aryText(3), aryText(4), aryText(6))
 
 					Dim sHighlight As String = aryText(3)
@@ -606,7 +606,7 @@ Public Class Form1
 			Application.DoEvents()
 		Loop
 
-		DataGridView_Syslog.DataSource = neueneue
+		DataGridView_Syslog.DataSource = neueTabelle
 	End Sub
 
 	Private Function Check_Logdatei_Global() As String
