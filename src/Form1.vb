@@ -198,12 +198,12 @@ Public Class Form1
 	End Sub
 
 	Private Function GetSyslogPriority(ByVal sSyslog As String) As String
-		Dim facility As Integer = CInt(sSyslog.Split(">").GetValue(0).ToString.Split("<").GetValue(1))
+		Dim priority As Integer = CInt(sSyslog.Split(">").GetValue(0).ToString.Split("<").GetValue(1))
 
 		' Priorität der Facility ermitteln
 		Dim facilityResult As String
-		Dim facilityNumeric As Integer = Math.Floor(facility / 8)
-		Dim facilitySeverity As Integer = facility - facilityNumeric * 8
+		Dim facilityNumeric As Integer = Math.Floor(priority / 8)
+		Dim severity As Integer = priority - facilityNumeric * 8
 		Select Case facilityNumeric
 			Case 0
 				facilityResult = "kernel"
@@ -258,7 +258,7 @@ Public Class Form1
 		End Select
 
 		' Severity der Priority ermitteln
-		Select Case facilitySeverity
+		Select Case severity
 			Case 0
 				facilityResult += " Emergency"
 			Case 1
