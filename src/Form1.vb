@@ -631,7 +631,6 @@ Public Class Form1
 		End If
 
 		' In MB umwandeln
-		Dim Logdatei_All As New DirectoryInfo(Application.StartupPath)
 		Select Case Dateilaenge_max_typ
 			Case "MB", "GB"
 				If Dateilaenge_max_typ = "GB" Then
@@ -742,7 +741,6 @@ Public Class Form1
 		End If
 
 		' In MB umwandeln
-		Dim Logdatei_All As New DirectoryInfo(Application.StartupPath)
 		Select Case Dateilaenge_max_typ
 			Case "MB", "GB"
 				If Dateilaenge_max_typ = "GB" Then
@@ -853,7 +851,6 @@ Public Class Form1
 		End If
 
 		' In MB umwandeln
-		Dim Logdatei_All As New DirectoryInfo(Application.StartupPath)
 		Select Case Dateilaenge_max_typ
 			Case "MB", "GB"
 				If Dateilaenge_max_typ = "GB" Then
