@@ -21,7 +21,7 @@ Public Class Form1
 	Dim udpcUDPClient As UdpClient
 
 	' Definieren der Logdatei-Pfade
-	Dim Syslog_LOG_Path As String = Application.StartupPath.ToString()
+	Dim Syslog_LOG_Path As String = Application.StartupPath
 	Dim Syslog_LOG_File As String
 	Dim Syslog_AllData_File As String = ""
 	Dim Syslog_Selected_Filename As String = ""
@@ -287,7 +287,7 @@ Public Class Form1
 	End Function
 
 	Private Sub Combobox_Files_AddItems()
-		Dim di As IO.DirectoryInfo = New IO.DirectoryInfo(Application.StartupPath.ToString)
+		Dim di As IO.DirectoryInfo = New IO.DirectoryInfo(Application.StartupPath)
 		Dim aryFi As IO.FileInfo() = di.GetFiles("*.log")
 		Dim fi As IO.FileInfo
 
@@ -310,12 +310,12 @@ Public Class Form1
 			aryText = Split(Syslog_Messages.Item(0), Syslog_Splitter)
 
 			' globale Logdatei
-			If Registry_Read_Value("Software\Garnono Soldevel\Syslog", "AlleDatenLog").ToString.ToLower <> "false" Then
+			If Registry_Read_Value("Software\Garnono Soldevel\Syslog", "AlleDatenLog").ToLower <> "false" Then
 				LogFile_Write(Check_Logdatei_Global, Syslog_Messages.Item(0))
 			End If
 
 			' Device Logdatei
-			If Registry_Read_Value("Software\Garnono Soldevel\Syslog", "AlleDatenDeviceLog").ToString.ToLower <> "false" Then
+			If Registry_Read_Value("Software\Garnono Soldevel\Syslog", "AlleDatenDeviceLog").ToLower <> "false" Then
 				LogFile_Write(Check_Logdatei_Device(aryText(0)), Syslog_Messages.Item(0))
 			End If
 
@@ -529,9 +529,9 @@ Public Class Form1
 		Dim SelectedColor As Color = Drawing.Color.White
 
 		Try
-			If TextBox_Highlight.Text.ToString.Trim <> "" Then
+			If TextBox_Highlight.Text.Trim <> "" Then
 				SelectedColor = Drawing.Color.White
-				For Each sHighlight_Item As String In TextBox_Highlight.Text.ToString.Split(";")
+				For Each sHighlight_Item As String In TextBox_Highlight.Text.Split(";")
 					If CurrentRow.Cells("Message").Value.ToString.Contains(sHighlight_Item) And sHighlight_Item.Trim <> "" Then
 						SelectedColor = Drawing.Color.Yellow
 					End If
@@ -585,8 +585,8 @@ Public Class Form1
 					Dim sHighlight As String = aryText(3)
 
 					Try
-						If TextBox_Highlight.Text.ToString.Trim <> "" Then
-							For Each sHighlight_Item As String In TextBox_Highlight.Text.ToString.Split(";")
+						If TextBox_Highlight.Text.Trim <> "" Then
+							For Each sHighlight_Item As String In TextBox_Highlight.Text.Split(";")
 								If sHighlight.Contains(sHighlight_Item) Then
 									DataGridView_Syslog.Rows(DataGridView_Syslog.Rows.Count - 1).DefaultCellStyle.BackColor = Drawing.Color.Yellow
 								End If
