@@ -177,7 +177,6 @@ Public Class Konfiguration
         ' ImagePath holds the executable path in quotes, so a path with spaces is not split at the
         ' first space.
         Call Registry_Write_Value("SYSTEM\CurrentControlSet\Services\IxraLorSyslog", "ImagePath", """" & Application.StartupPath & "\MSoldevel Syslog Service.exe""")
-        Call Registry_Write_Value("SYSTEM\CurrentControlSet\Services\IxraLorSyslog", "ImagePath", """" & Application.StartupPath & "\MSoldevel Syslog Service.exe""")
     End Sub
 
     ''' <summary>
