@@ -1,4 +1,4 @@
-' J9, J10: the settings dialog for the log files and the filter logs.
+' The settings dialog for the log files and the filter logs.
 Public Class KonfigurationTests
 
     Private Shared Function Werte(ParamArray Objekte As Object()) As String()

@@ -1,4 +1,4 @@
-' J2, J3, J4: receiving on UDP port 514 and writing the log files, with their rules.
+' Receiving on UDP port 514 and writing the log files, with their rules.
 Public Class LogTests
 
     Private Const Schluessel As String = Zustand.Schluessel

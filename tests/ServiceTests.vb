@@ -1,7 +1,7 @@
 Imports System.Diagnostics
 Imports System.ServiceProcess
 
-' J13, J14: service control through Konfiguration and the sc.exe stand-in, and service mode.
+' Service control through Konfiguration and the sc.exe stand-in, and service mode.
 Public Class ServiceTests
 
     Private Shared ReadOnly Dienstdatei As String = Path.Combine(Programm.Ordner, "MSoldevel Syslog Service.exe")

@@ -1,6 +1,6 @@
 Imports System.Diagnostics
 
-' J1, J11, J12: start with the licence agreement, help, service program and its version.
+' Start with the licence agreement, help, service program and its version.
 Public Class StartTests
 
     Private Shared Function Eula() As String

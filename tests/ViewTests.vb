@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' J5, J6, J7, J8: Live View, File View, the grid's tools and the file list.
+' Live View, File View, the grid's tools and the file list.
 Public Class ViewTests
 
     Private Shared Function Nachrichten(p As Programm) As String()
