@@ -34,7 +34,7 @@ Partial Class Hilfe
         Me.RichTextBox1.Size = New System.Drawing.Size(592, 403)
         Me.RichTextBox1.TabIndex = 0
         Me.RichTextBox1.Text = "IxraLor Syslog empfängt Syslog-Meldungen auf UDP-Port 514 und schreibt sie in Logdateien im Programmordner:" & vbLf & _
-            "- alldata.log (oder JJJJMT_alldata.log pro Tag) mit den Meldungen aller Geräte," & vbLf & _
+            "- alldata.log (oder JJJJMMTT_alldata.log pro Tag) mit den Meldungen aller Geräte," & vbLf & _
             "- <IP>_data.log je Gerät," & vbLf & _
             "- <IP>_<Logname>.log mit den Meldungen eines Geräts, die einen der Filter enthalten." & vbLf & vbLf & _
             "Live View: Datei wählen und Start drücken. Neue Zeilen erscheinen laufend in der Tabelle, Stop beendet die Anzeige." & vbLf & _
